@@ -1,0 +1,3 @@
+Public Class helpForm
+
+End Class
