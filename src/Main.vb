@@ -70,7 +70,7 @@ Public Class Main
                             If mLostFiles > 0 Then
                                 ' The placeholder is written to the exact path that moveFile puts
                                 ' into the XML for missing files.
-                                NoFilePictureBox.Image.Save(lblRootPath.Text & "\" & mNewSkinName & "\nofile.png", System.Drawing.Imaging.ImageFormat.Png)
+                                NoFilePictureBox.Image.Save(Path.Combine(lblRootPath.Text, mNewSkinName, "nofile.png"), System.Drawing.Imaging.ImageFormat.Png)
                                 MsgBox("Done! (But " + Trim(mLostFiles) + " files where not found)" + vbCrLf + vbCrLf + "You should verify your source project in HSTouch and try agein before deleting any source graphic files!", MsgBoxStyle.Exclamation)
                             Else
                                 MsgBox("Done!" + vbCrLf + vbCrLf + "Please check result project in HSTouch before deleting any source graphic files!", MsgBoxStyle.Information)
