@@ -114,8 +114,7 @@ Public Class Main
 
             ' An existing skin folder is refused, so a run never merges into or overwrites an
             ' earlier skin.
-            If BuildNewSkin(lblRootPath.Text & "\" & mNewSkinName) Then
-                openXMLFile(XMLFile)
+            If BuildNewSkin(lblRootPath.Text & "\" & mNewSkinName) AndAlso openXMLFile(XMLFile) Then
                 scann_tags()
                 ' The original is renamed to "<name>.xml.BAK" before the rewritten document is
                 ' saved under the original name. If the rename fails, nothing is saved and the
@@ -284,6 +283,7 @@ Public Class Main
                     FileCopy(oldFileNameAndPath, lblRootPath.Text & "\" & newFileNameAndPath)
                 Catch ex As Exception
                     MsgBox("Error Copying file: " & ex.Message, MsgBoxStyle.Critical)
+                    Exit Sub
                 End Try
             Else
                 ' file not found:

@@ -1,5 +1,5 @@
 ''' <summary>
-''' One test a job, through Main as the program joins it. None reaches a MsgBox: it is modal.
+''' One test a job, through Main as the program joins it. A MsgBox is modal: only a test that closes it reaches one.
 ''' </summary>
 Public Class MainTests
     Implements IDisposable
@@ -76,6 +76,21 @@ Public Class MainTests
         Assert.Equal("", Text(xml, "SIFilename"))
         Assert.Equal("\old\misc\logo.png", Text(xml, "OtherImage"))
         Assert.Contains("<PointerImageFile>\old\missing.png</PointerImageFile>", System.IO.File.ReadAllText(project & ".BAK"))
+    End Sub
+
+    <Fact>
+    Public Sub Drop_OfAnUnreadableProjectLeavesItInPlace()
+        Dim project As String = MakeProject("Broken", "<ImageFile>")
+        Dim original As String = System.IO.File.ReadAllText(project)
+        ' Its MsgBoxes are closed as they show.
+        Dim closer As New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of Form)().Where(Function(f) f IsNot form).ToList().ForEach(Sub(f) f.Close())
+
+        Assert.False(form.ProssessProjectFile(project))
+
+        closer.Dispose()
+        Assert.Equal(original, System.IO.File.ReadAllText(project))
+        Assert.False(System.IO.File.Exists(project & ".BAK"))
     End Sub
 
     <Fact>
